@@ -50,6 +50,7 @@ Partial Class Form1
         'WebPic
         '
         Me.WebPic.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.WebPic.ContextMenuStrip = Me.ContextMenuStrip1
         Me.WebPic.Location = New System.Drawing.Point(0, 0)
         Me.WebPic.Name = "WebPic"
         Me.WebPic.Size = New System.Drawing.Size(869, 497)

@@ -72,6 +72,39 @@ Public Class Form1
         End If
     End Sub
 
+    Private Sub WebPic_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If WebPic.Image Is Nothing Then Exit Sub
+        If RectangleIs = True Then
+            ' The release gives the area's maximum X and minimum Y; the rectangle ends the mode.
+            getPtXYByColRowNUM(pColXminNum, pRowYmaxNum, pPicPix, WebPic, sender, e)
+            downmaxX = L_x
+            downMinY = L_y
+            UpX = e.X
+            UpY = e.Y
+            StartX = m_MousePosX
+            StartY = m_MousePosY
+            EndX = e.X
+            EndY = e.Y
+            Rect = New Rectangle(StartX, StartY, EndX - StartX, EndY - StartY)
+            Dim g As Graphics = WebPic.CreateGraphics
+            g.DrawRectangle(Pens.Red, Rect)
+            g.Dispose()
+            RectangleIs = False
+        ElseIf PanIs = True Then
+            m_DeltaX = e.X - m_MousePosX
+            m_DeltaY = e.Y - m_MousePosY
+            m_Leftx = m_DeltaX
+            m_Lefty = m_DeltaY
+            picturemove(sender, e, WebPic)
+            ' The new centre is the point of the shown view that the drag brings to the middle.
+            getPtXYByColRowNUM(pColXminNum, pRowYmaxNum, pPicPix, WebPic, sender, _
+                New MouseEventArgs(e.Button, 0, WebPic.Width \ 2 - m_DeltaX, WebPic.Height \ 2 - m_DeltaY, 0))
+            CenterLon = L_x
+            CenterLat = L_y
+            Timer2.Start()
+        End If
+    End Sub
+
     ''' <summary>
     ''' Reloads imagery at the cursor position ZoomXlon/ZoomYlat. The level is clamped to 1..19, or
     ''' 1..20 when GetPixCountry is True; e.g. 21 becomes 19 in the first case.
@@ -142,6 +175,11 @@ Public Class Form1
     End Sub
     Private Sub About_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles About.Click
         MessageBox.Show("版权@示例用户", "天地图2.0 Viewer", MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    Private Sub MnuDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuDefault.Click
+        RectangleIs = False
+        PanIs = False
     End Sub
 
     Private Sub MnuPan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuPan.Click

@@ -105,12 +105,12 @@ Public Class SetLonLat
                         g.DrawImage(System.Drawing.Image.FromStream(m), (pColXMin - 1) * 256, (pRowYMin - 1) * 256)
                         Form1.WebPic.Image = Bmp
                     ElseIf ValueNum > 0 Then
-                        g.DrawImage(System.Drawing.Image.FromFile(Url1 & "\ept.jpg"), (pColXMin - 1) * 256, (pRowYMin - 1) * 256)
+                        g.DrawImage(System.Drawing.Image.FromFile(Url1 & "/ept.jpg"), (pColXMin - 1) * 256, (pRowYMin - 1) * 256)
                         Form1.WebPic.Image = Bmp
                     End If
                 ElseIf Err404Int > 0 Then
 
-                    g.DrawImage(System.Drawing.Image.FromFile(Url1 & "\ept.jpg"), (pColXMin - 1) * 256, (pRowYMin - 1) * 256)
+                    g.DrawImage(System.Drawing.Image.FromFile(Url1 & "/ept.jpg"), (pColXMin - 1) * 256, (pRowYMin - 1) * 256)
 
                     Form1.WebPic.Image = Bmp
                 End If
@@ -174,8 +174,10 @@ Public Class SetLonLat
     Public Shared Function GetData(ByVal url As String) As String
         Dim req As HttpWebRequest = HttpWebRequest.Create(url)
         req.Method = "GET"
-        Dim ser As StreamReader = New StreamReader(req.GetResponse().GetResponseStream())
-        Return ser.ReadToEnd
+        ' Closing the reader closes the response, which frees its connection for the next request.
+        Using ser As StreamReader = New StreamReader(req.GetResponse().GetResponseStream())
+            Return ser.ReadToEnd
+        End Using
     End Function
 
     Private Sub SetLonLat_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -325,10 +327,10 @@ Public Class SetLonLat
                         m = New IO.MemoryStream(Client.DownloadData(RealURL))
                         gr.DrawImage(System.Drawing.Image.FromStream(m), yt * 256, xt * 256)
                     ElseIf ValueNum > 0 Then
-                        gr.DrawImage(System.Drawing.Image.FromFile(Url1 & "\ept.jpg"), yt * 256, xt * 256)
+                        gr.DrawImage(System.Drawing.Image.FromFile(Url1 & "/ept.jpg"), yt * 256, xt * 256)
                     End If
                 ElseIf Err404Int > 0 Then
-                    gr.DrawImage(System.Drawing.Image.FromFile(Url1 & "\ept.jpg"), yt * 256, xt * 256)
+                    gr.DrawImage(System.Drawing.Image.FromFile(Url1 & "/ept.jpg"), yt * 256, xt * 256)
                 End If
                 Oknum = Oknum + 1
                 xt = xt + 1
