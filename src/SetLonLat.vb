@@ -187,6 +187,7 @@ Public Class SetLonLat
         End If
         ' Checking the radio button raises TxtRadioSel_CheckedChanged, which fills the service
         ' type list and replaces the designer's coordinates.
+        GetPixCountry = False
         TxtRadioSel.Checked = True
 
     End Sub

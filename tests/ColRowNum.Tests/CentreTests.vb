@@ -20,13 +20,19 @@ Public Class CentreTests
         Assert.Equal(0.0000858306884765625, pPicPix)
     End Sub
 
-    <Fact>
-    Public Sub WmsTab_LoadsTheWmtsTilesOfWuxi()
+    ' 设置中心点坐标 on the WMS格式 tab with 无锡市 at level 14.
+    Private Function LoadWuxi() As SetLonLat
         Dim d As SetLonLat = OpenCentreDialog()
         d.Tabcontrol1.SelectedTab = d.Geoserver
         d.ComboBox2.SelectedIndex = 0
         d.ComboBox1.Text = "14"
         d.Button1.PerformClick()
+        Return d
+    End Function
+
+    <Fact>
+    Public Sub WmsTab_LoadsTheWmtsTilesOfWuxi()
+        LoadWuxi()
         AssertMosaic("http://203.0.113.10/wmtsservice/wuxi_raster?FORMAT=image%2Fpng&service=WMTS&VERSION=1%2E0%2E0&STYLE=jsvector" & _
                      "&TILECOL={2}&TILEMATRIXSET=sss&REQUEST=GetTile&LAYER=0&TILEROW={1}&TILEMATRIX={0}", 120.28, 31.4929, 14)
         Assert.Equal(0.00008583068847656253, pPicPix)
@@ -34,6 +40,14 @@ Public Class CentreTests
         Mouse("OnMouseWheel", 400, 200, -120)
         Mouse("OnMouseWheel", 400, 200, -120)
         WaitUntil(Function() Main.labLevel.Text = "显示级别：20")
+    End Sub
+
+    <Fact>
+    Public Sub NewDialogAfterTheWmsTab_LoadsTheRestTilesInInputMode()
+        LoadWuxi().Close()
+        Application.DoEvents()
+        LoadRest(15)
+        AssertMosaic(RestTile, 120.28, 31.922, 15)
     End Sub
 
     <Fact>
