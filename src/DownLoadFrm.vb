@@ -68,20 +68,20 @@ Public Class DownLoadFrm
             Exit Sub
         End If
 
-        minX = CDbl(TxtLonMin.Text)
-        minY = CDbl(TxtLatMin.Text)
-        maxX = CDbl(TxtLonMax.Text)
-        maxY = CDbl(TxtLatMax.Text)
-
-        ' The download is centred on the midpoint of the entered box.
-        longitude = (minX + maxX) / 2
-        latitude = (minY + maxY) / 2
-
-        ' Takes the last three characters of the chosen path, i.e. the tif or jpg extension.
-        FileFormat = Microsoft.VisualBasic.Right(pathSave, 3)
-
-        ZoomLevelInt = CInt(LevelComb)
         Try
+            minX = CDbl(TxtLonMin.Text)
+            minY = CDbl(TxtLatMin.Text)
+            maxX = CDbl(TxtLonMax.Text)
+            maxY = CDbl(TxtLatMax.Text)
+
+            ' The download is centred on the midpoint of the entered box.
+            longitude = (minX + maxX) / 2
+            latitude = (minY + maxY) / 2
+
+            ' The chosen path's extension after its last dot, in lower case: tif, tiff, jpg or jpeg.
+            FileFormat = LCase(Mid(pathSave, InStrRev(pathSave, ".") + 1))
+
+            ZoomLevelInt = CInt(LevelComb)
 
             SetLonLat.DownloadWebImg(Form1.WebPic, longitude, latitude, strURL, CStr(ZoomLevelInt))
         Catch ex As Exception
@@ -119,21 +119,25 @@ Public Class DownLoadFrm
         ' This local shadows the shared ZoomLevelInt, so estimating the size does not change the
         ' level used for downloading.
         Dim ZoomLevelInt As Integer
-        ZoomLevelInt = Convert.ToInt32(ComboBox1.Text)
-        Dim minX, maxX, minY, maxY As Double
-        Dim colMin, colMax As Long
-        Dim rowMin, rowMax As Long
+        Try
+            ZoomLevelInt = Convert.ToInt32(ComboBox1.Text)
+            Dim minX, maxX, minY, maxY As Double
+            Dim colMin, colMax As Long
+            Dim rowMin, rowMax As Long
 
-        minX = CDbl(TxtLonMin.Text)
-        maxY = CDbl(TxtLatMax.Text)
-        maxX = CDbl(TxtLonMax.Text)
-        minY = CDbl(TxtLatMin.Text)
+            minX = CDbl(TxtLonMin.Text)
+            maxY = CDbl(TxtLatMax.Text)
+            maxX = CDbl(TxtLonMax.Text)
+            minY = CDbl(TxtLatMin.Text)
 
-        getDownXY(minX, maxY, maxX, minY, colMin, rowMin, colMax, rowMax, ZoomLevelInt)
+            getDownXY(minX, maxY, maxX, minY, colMin, rowMin, colMax, rowMax, ZoomLevelInt)
 
-        ' Each tile is 256×256 pixels at 3 bytes per pixel, and Abs lets the corners come in
-        ' either order. Example: rows 10–13 and cols 20–23 give 4×4×196608 bytes = 3.00M.
-        Label6.Text = "文件大小预计：" & Format(((Math.Abs(rowMax - rowMin) + 1) * (Math.Abs(colMax - colMin) + 1) * 3 * 256 * 256) / 1024 / 1024, "0.00") & "M"
+            ' Each tile is 256×256 pixels at 3 bytes per pixel, and Abs lets the corners come in
+            ' either order. Example: rows 10–13 and cols 20–23 give 4×4×196608 bytes = 3.00M.
+            Label6.Text = "文件大小预计：" & Format(((Math.Abs(rowMax - rowMin) + 1) * (Math.Abs(colMax - colMin) + 1) * 3 * 256 * 256) / 1024 / 1024, "0.00") & "M"
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
+        End Try
 
     End Sub
 

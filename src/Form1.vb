@@ -255,15 +255,22 @@ Public Class Form1
         Dim sRowPiexl As Integer
         Dim sName As String
 
-        For i = 1 To Iline
-            '将第i行按","分割数组，第一部分为点名称，第三部分为经度，第四部分为纬度
-            arrXY = Split(ReadTxtXY(i), ",")
-            ptX = Convert.ToDouble(arrXY(2))
-            ptY = Convert.ToDouble(arrXY(3))
-            sName = arrXY(0)
-            getPixXY(pColXminNum, pRowYmaxNum, pPicPix, Me.WebPic, ptX, ptY, sColPiexl, sRowPiexl)
-            DrawPointOnMap(i, sName, sColPiexl, sRowPiexl)
-        Next
+        ' A short or non-numeric line stops the plot with a message, and later zooms plot nothing
+        ' until a file is read again.
+        Try
+            For i = 1 To Iline
+                '将第i行按","分割数组，第一部分为点名称，第三部分为经度，第四部分为纬度
+                arrXY = Split(ReadTxtXY(i), ",")
+                ptX = Convert.ToDouble(arrXY(2))
+                ptY = Convert.ToDouble(arrXY(3))
+                sName = arrXY(0)
+                getPixXY(pColXminNum, pRowYmaxNum, pPicPix, Me.WebPic, ptX, ptY, sColPiexl, sRowPiexl)
+                DrawPointOnMap(i, sName, sColPiexl, sRowPiexl)
+            Next
+        Catch ex As Exception
+            DrawPnt = False
+            MessageBox.Show(ex.ToString)
+        End Try
 
     End Sub
 
@@ -286,6 +293,10 @@ Public Class Form1
         gPic(i).FillEllipse(brush, X, Y, 10, 10)
         gPic(i).DrawString(Name, font, brush, X, Y + 5)
         gPic(i).Save()
+        gPic(i).Dispose()
+        font.Dispose()
+        brush.Dispose()
+        pen.Dispose()
     End Sub
 
     Private Sub ReadXYFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReadXYFile.Click
@@ -295,7 +306,7 @@ Public Class Form1
                 With OpenFileDialog1
                     .Title = "打开坐标文件，坐标系同卫星影像"
                     .Filter = "文本文件(*.TXT)|*.txt"
-                    .ShowDialog()
+                    If .ShowDialog() <> DialogResult.OK Then Exit Sub
                     txtFilePath = .FileName
                 End With
 
@@ -324,7 +335,7 @@ Public Class Form1
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.ToString)
         End Try
     End Sub
 

@@ -383,7 +383,7 @@ Module Module1
                 pScale = 9027.99546661
                 pPicPix = 0.0000214576721191406
             Case 17
-                pScale = 2254.4677204799655
+                pScale = 4513.99773331
                 pPicPix = 0.0000107288360595703
             Case 18
                 pScale = 2256.99886665
@@ -490,10 +490,10 @@ Module Module1
 
     '将每个层级的col,row写入jgw,tfw文件中
     Public Sub WriteCoordTxtFile(ByVal FilePath As String)
-        ' The extension test is case-sensitive and three letters long. Only names ending in
-        ' lowercase "jpg" or "tif" get a world file name. For any other name FileNameInt stays
-        ' Nothing and the StreamWriter below throws.
-        Dim FileExe As String = Microsoft.VisualBasic.Right(FilePath, 3) 'path的后三名，扩展名
+        ' The extension after the last dot is compared in lower case. Only jpg, jpeg, tif and tiff
+        ' get a world file name. For any other name FileNameInt stays Nothing and the StreamWriter
+        ' below throws.
+        Dim FileExe As String = LCase(Mid(FilePath, InStrRev(FilePath, ".") + 1)) 'path的扩展名
         Dim ie As Long '文件名中的点开始计数
         Dim FileNameInt As String = Nothing
         Dim ZuoXiaoX As Double  '左下角和右上角经纬度坐标
@@ -502,10 +502,10 @@ Module Module1
         Dim ZuoSuoY As Double
         ie = InStrRev(FilePath, ".")  '文件中最后一个点
         Select Case FileExe '判断文件格式
-            Case "jpg" '与图像同名，格式为jgw
+            Case "jpg", "jpeg" '与图像同名，格式为jgw
                 ' Left keeps the dot, so "map.jpg" becomes "map.jgw".
                 FileNameInt = Microsoft.VisualBasic.Left(FilePath, ie) & "jgw"
-            Case "tif" '与图像同名，格式为tfw
+            Case "tif", "tiff" '与图像同名，格式为tfw
                 FileNameInt = Microsoft.VisualBasic.Left(FilePath, ie) & "tfw"
         End Select
 
@@ -539,21 +539,22 @@ Module Module1
         Dim mBmp As System.Drawing.Bitmap
         mBmp = New System.Drawing.Bitmap(Pb.Image)
 
-        ' Formats other than "jpg" and "tif" save nothing and show no message.
+        ' Formats other than jpg, jpeg, tif and tiff save nothing and show no message.
         Select Case FileFormat
-            Case "jpg"
+            Case "jpg", "jpeg"
                 mBmp.Save(Path, System.Drawing.Imaging.ImageFormat.Jpeg)
 
                 WriteCoordTxtFile(Path) '写Txt文件
 
                 MessageBox.Show("下载完成", "提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Case "tif"
+            Case "tif", "tiff"
                 mBmp.Save(Path, System.Drawing.Imaging.ImageFormat.Tiff)
 
                 WriteCoordTxtFile(Path) '写Txt文件
 
                 MessageBox.Show("下载完成", "提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Select
+        mBmp.Dispose()
 
     End Sub
 
@@ -578,12 +579,13 @@ Module Module1
         LatNumAll = Math.Ceiling(180 / (pPicPix * 256)) '适量行的个数
 
         ' Rows count from latitude 90 downwards, so the top row comes from Ymax and the bottom row
-        ' from Ymin.
-        pRowMin = LatNumAll * (90 - Ymax) / 180 '行数   Ymax
-        pColMin = LonNumAll * (Xmin + 180) / 360  '列数   Min
+        ' from Ymin. Each index is floored to the tile that holds that edge, so the tiles cover the
+        ' whole box.
+        pRowMin = Math.Floor(LatNumAll * (90 - Ymax) / 180) '行数   Ymax
+        pColMin = Math.Floor(LonNumAll * (Xmin + 180) / 360)  '列数   Min
 
-        pRowMax = LatNumAll * (90 - Ymin) / 180 '行数   Ymin
-        pColMax = LonNumAll * (Xmax + 180) / 360  '列数 Max
+        pRowMax = Math.Floor(LatNumAll * (90 - Ymin) / 180) '行数   Ymin
+        pColMax = Math.Floor(LonNumAll * (Xmax + 180) / 360)  '列数 Max
 
     End Sub
 

@@ -71,7 +71,7 @@ Public Class SetLonLat
         Bmp = New Bitmap(256 * WNum, 256 * HNum)
         g = System.Drawing.Graphics.FromImage(Bmp)
         If Not GetPixCountry Then
-            If Not URL.ToLower.StartsWith("http://") Then
+            If Not URL.ToLower.StartsWith("http://") And Not URL.ToLower.StartsWith("https://") Then
                 URL = "http://" & URL
             End If
         End If
@@ -130,6 +130,8 @@ Public Class SetLonLat
 
     End Sub
     Public Sub getErr404(ByRef url As String)
+        ' Cleared first, so a tile that loads does not repeat the error of an earlier one.
+        ErrinfMsg = Nothing
         Try
             ' GetResponse throws a WebException for an error status, so a 404 or an unreachable
             ' host ends up in the Catch.
@@ -292,7 +294,7 @@ Public Class SetLonLat
         gr2 = System.Drawing.Graphics.FromImage(Bmp)
         Oknum = 0
         If Not GetPixCountry Then
-            If Not URL.ToLower.StartsWith("http://") Then
+            If Not URL.ToLower.StartsWith("http://") And Not URL.ToLower.StartsWith("https://") Then
                 URL = "http://" & URL
             End If
         End If
@@ -321,6 +323,9 @@ Public Class SetLonLat
                 ' Flag is set by ErrorInfo for a server or network failure. Exiting here skips the
                 ' save.
                 If Flag Then
+                    gr.Dispose()
+                    gr2.Dispose()
+                    Client.Dispose()
                     Exit Sub
                 End If
                 If Err404Int = 0 Then
@@ -345,6 +350,7 @@ Public Class SetLonLat
         SaveImg(pathSave, FileFormat, Form1.WebPic)
 
         gr.Dispose()
+        gr2.Dispose()
         Client.Dispose()
     End Sub
     Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged

@@ -7,6 +7,14 @@ Public Class CentreTests
         AssertMosaic(RestTile, 120.28, 31.922, 15)
     End Sub
 
+    <Fact>
+    Public Sub InputMode_KeepsAnHttpsAddressAsTyped()
+        Dim d As SetLonLat = OpenCentreDialog()
+        d.TextUrl.Text = "https://mapserver.jiangyin.gov.cn"
+        d.Button1.PerformClick()
+        Assert.StartsWith("https://mapserver.jiangyin.gov.cn/arcgis/rest/services/jyyx/MapServer/tile/15/", RealURL)
+    End Sub
+
     <Theory>
     <InlineData(0, "http://www.luzhoumap.cn/imap/iMapServer/DefaultRest/services/lz2000dom/tile/{0}/{1}/{2}", 105.438, 28.874)>
     <InlineData(1, "http://www.scgis.net.cn/imap/iMapServer/DefaultRest/services/newtianditudom/tile/{0}/{1}/{2}", 104.064, 30.665)>

@@ -24,12 +24,14 @@ Public Class DownloadTests
         Return file
     End Function
 
+    ' The west edge lies in the first or in the second half of column 54663; either way that column is the first.
     <Theory>
-    <InlineData("area.tif", "area.tfw")>
-    <InlineData("area.jpg", "area.jgw")>
-    Public Sub Download_SavesTheStitchedAreaWithItsWorldFile(ByVal name As String, ByVal worldName As String)
+    <InlineData("area.tif", "area.tfw", "120.2742")>
+    <InlineData("area.jpg", "area.jgw", "120.2770")>
+    <InlineData("AREA.TIFF", "AREA.tfw", "120.2742")>
+    Public Sub Download_SavesTheStitchedAreaWithItsWorldFile(ByVal name As String, ByVal worldName As String, ByVal west As String)
         LoadRest(15)
-        Dim d As DownLoadFrm = OpenDownload("120.2742", "120.2907", "31.9139", "31.9304")
+        Dim d As DownLoadFrm = OpenDownload(west, "120.2907", "31.9139", "31.9304")
         Dim file As String = ChooseSavePath(d, name)
         Dim said As Func(Of String) = AnswerMessage("提示")
         d.Button1.PerformClick()
@@ -52,11 +54,18 @@ Public Class DownloadTests
     End Sub
 
     <Fact>
-    Public Sub Download_WithoutAMapIsRefused()
+    Public Sub Download_WithoutAMapIsRefused_AndAnEmptyBoxShowsTheError()
         Dim d As DownLoadFrm = OpenDownload("120.2742", "120.2907", "31.9139", "31.9304")
         Dim said As Func(Of String) = AnswerMessage("提示")
         d.Button1.PerformClick()
         Assert.Equal("地图读取没有初始化！", said())
+        LoadRest(15)
+        d.TxtLonMin.Text = ""
+        For Each button As Button In {d.Button1, d.Button4}
+            said = AnswerMessage("")
+            button.PerformClick()
+            Assert.Contains("InvalidCastException", said())
+        Next
     End Sub
 
     <Fact>

@@ -40,4 +40,17 @@ Public Class PointsTests
         Zoom(17)
         Assert.False(DotShown(lon, lat))
     End Sub
+
+    <Fact>
+    Public Sub ReadPoints_WithABlankLine_ShowsTheError_AndZoomsWithoutThem()
+        LoadRest(15)
+        Dim file As String = Path.GetTempFileName()
+        IO.File.WriteAllLines(file, {"A,1,120.28,31.922", ""})
+        AnswerFileDialog(Main.OpenFileDialog1, "打开坐标文件，坐标系同卫星影像", file)
+        Dim said As Func(Of String) = AnswerMessage("")
+        Main.ReadXYFile.PerformClick()
+        Assert.Contains("IndexOutOfRangeException", said())
+        Zoom(16)
+        Assert.False(Main.DrawPnt)
+    End Sub
 End Class
