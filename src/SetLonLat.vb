@@ -24,13 +24,19 @@ Public Class SetLonLat
 
         End If
 
-        CenterLon = TxtLon.Text
-        CenterLat = TxtLat.Text
-        ChooseLevel = ComboBox1.Text
-        ' CInt throws if the level text is not a number.
-        ZoomLevelInt = CInt(ChooseLevel)
-        NumLon = TxtLon.Text
-        NumLat = TxtLat.Text
+        ' A centre or level that is not a number, such as an empty box, throws here and is shown
+        ' by the Catch.
+        Try
+            CenterLon = TxtLon.Text
+            CenterLat = TxtLat.Text
+            ChooseLevel = ComboBox1.Text
+            ZoomLevelInt = CInt(ChooseLevel)
+            NumLon = TxtLon.Text
+            NumLat = TxtLat.Text
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
+            Exit Sub
+        End Try
         If TxtRadioSelIs = True Then
             strURL = Trim(TextUrl.Text)
         ElseIf VipRadioSelIs = True Then

@@ -59,12 +59,19 @@ Public Class CentreTests
     End Sub
 
     <Fact>
-    Public Sub EmptyAddressIsRefused_AndToBeAddedDoesNothing()
+    Public Sub EmptyAddressIsRefused_EmptyCentreShowsTheError_AndToBeAddedDoesNothing()
         Dim d As SetLonLat = OpenCentreDialog()
+        Dim address As String = d.TextUrl.Text
         d.TextUrl.Text = ""
         Dim said As Func(Of String) = AnswerMessage("天地图 2.0 Viewer")
         d.Button1.PerformClick()
         Assert.StartsWith("下载网址不能为空", said())
+        Assert.Null(Main.WebPic.Image)
+        d.TextUrl.Text = address
+        d.TxtLon.Text = ""
+        said = AnswerMessage("")
+        d.Button1.PerformClick()
+        Assert.Contains("InvalidCastException", said())
         Assert.Null(Main.WebPic.Image)
         d.Tabcontrol1.SelectedTab = d.Geoserver
         d.ComboBox2.SelectedIndex = 1
