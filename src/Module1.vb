@@ -491,45 +491,40 @@ Module Module1
     '将每个层级的col,row写入jgw,tfw文件中
     Public Sub WriteCoordTxtFile(ByVal FilePath As String)
         ' The extension after the last dot is compared in lower case. Only jpg, jpeg, tif and tiff
-        ' get a world file name. For any other name FileNameInt stays Nothing and the StreamWriter
+        ' get a world file name. For any other name WorldFileName stays Nothing and the StreamWriter
         ' below throws.
-        Dim FileExe As String = LCase(Mid(FilePath, InStrRev(FilePath, ".") + 1)) 'path的扩展名
+        Dim FileExt As String = LCase(Mid(FilePath, InStrRev(FilePath, ".") + 1)) 'path的扩展名
         Dim ie As Long '文件名中的点开始计数
-        Dim FileNameInt As String = Nothing
-        Dim ZuoXiaoX As Double  '左下角和右上角经纬度坐标
-        Dim ZuoXiaoY As Double
-        Dim ZuoSuoX As Double
-        Dim ZuoSuoY As Double
+        Dim WorldFileName As String = Nothing
+        Dim ZuoShangX As Double  '左上角经纬度坐标
+        Dim ZuoShangY As Double
         ie = InStrRev(FilePath, ".")  '文件中最后一个点
-        Select Case FileExe '判断文件格式
+        Select Case FileExt '判断文件格式
             Case "jpg", "jpeg" '与图像同名，格式为jgw
                 ' Left keeps the dot, so "map.jpg" becomes "map.jgw".
-                FileNameInt = Microsoft.VisualBasic.Left(FilePath, ie) & "jgw"
+                WorldFileName = Microsoft.VisualBasic.Left(FilePath, ie) & "jgw"
             Case "tif", "tiff" '与图像同名，格式为tfw
-                FileNameInt = Microsoft.VisualBasic.Left(FilePath, ie) & "tfw"
+                WorldFileName = Microsoft.VisualBasic.Left(FilePath, ie) & "tfw"
         End Select
 
         '求经纬度
-        ZuoXiaoX = (CoodXminNum / LonNumAll) * 360 - 180 '左下角经纬度
-        ZuoXiaoY = 90 - (CoodYmaxNum / LatNumAll) * 180
+        ZuoShangX = (CoodXminNum / LonNumAll) * 360 - 180 '左上角经纬度
+        ZuoShangY = 90 - (CoodYmaxNum / LatNumAll) * 180
 
-        ZuoSuoX = ZuoXiaoX '最小坐标
-        ZuoSuoY = ZuoXiaoY
-
-        Dim aa As IO.StreamWriter = New IO.StreamWriter(FileNameInt)
+        Dim WorldFile As IO.StreamWriter = New IO.StreamWriter(WorldFileName)
         ' The six-line world file holds the x pixel size, two zero rotation terms, a negative y
         ' pixel size because image rows run south, then the x and y of the reference point. Values
         ' use the current culture's number format.
-        aa.WriteLine(pPicPix)
-        aa.WriteLine("0.0000000000")
-        aa.WriteLine("0.0000000000")
-        aa.WriteLine(pPicPix * -1)
-        aa.WriteLine(ZuoSuoX)
-        aa.WriteLine(ZuoSuoY)
-        aa.Flush()
-        aa.Close()
+        WorldFile.WriteLine(pPicPix)
+        WorldFile.WriteLine("0.0000000000")
+        WorldFile.WriteLine("0.0000000000")
+        WorldFile.WriteLine(pPicPix * -1)
+        WorldFile.WriteLine(ZuoShangX)
+        WorldFile.WriteLine(ZuoShangY)
+        WorldFile.Flush()
+        WorldFile.Close()
 
-        aa = Nothing
+        WorldFile = Nothing
 
     End Sub
 
