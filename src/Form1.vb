@@ -282,21 +282,17 @@ Public Class Form1
 
         Dim brush As Brush
         Dim font As Font
-        Dim gPic() As Graphics
-        ReDim Preserve gPic(i)
-        gPic(i) = Me.WebPic.CreateGraphics
+        Dim gPic As Graphics = Me.WebPic.CreateGraphics
         font = New Font("宋体", 20, FontStyle.Regular, GraphicsUnit.Pixel)
-        gPic(i).SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+        gPic.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         brush = New SolidBrush(Drawing.Color.Red)
-        Dim pen = New Drawing.Pen(Color.Red)
         ' A 10x10 dot with its top-left corner at X,Y; the label starts 5 pixels lower.
-        gPic(i).FillEllipse(brush, X, Y, 10, 10)
-        gPic(i).DrawString(Name, font, brush, X, Y + 5)
-        gPic(i).Save()
-        gPic(i).Dispose()
+        gPic.FillEllipse(brush, X, Y, 10, 10)
+        gPic.DrawString(Name, font, brush, X, Y + 5)
+        gPic.Save()
+        gPic.Dispose()
         font.Dispose()
         brush.Dispose()
-        pen.Dispose()
     End Sub
 
     Private Sub ReadXYFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReadXYFile.Click
