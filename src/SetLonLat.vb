@@ -243,7 +243,6 @@ Public Class SetLonLat
         ElseIf e.TabPage.Name = "Arcserver" Then
             TxtRadioSel.Checked = True
             VipNetSelect.Enabled = False
-            VipNetSelect.Enabled = False
             GetPixCountry = False
             TxtRadioSel.Enabled = True
             VipRadioSel.Enabled = True
@@ -259,7 +258,6 @@ Public Class SetLonLat
         Dim Url1 As String
         Dim Bmp As Bitmap
         Dim gr As Graphics
-        Dim gr2 As Graphics
         Dim HNum As Integer
         Dim pColX, pRowY, pRowYMin As Long
         Dim m As IO.MemoryStream
@@ -297,7 +295,6 @@ Public Class SetLonLat
 
         Bmp = New Bitmap(256 * WNum, 256 * HNum)
         gr = System.Drawing.Graphics.FromImage(Bmp)
-        gr2 = System.Drawing.Graphics.FromImage(Bmp)
         Oknum = 0
         If Not GetPixCountry Then
             If Not URL.ToLower.StartsWith("http://") And Not URL.ToLower.StartsWith("https://") Then
@@ -330,7 +327,6 @@ Public Class SetLonLat
                 ' save.
                 If Flag Then
                     gr.Dispose()
-                    gr2.Dispose()
                     Client.Dispose()
                     Exit Sub
                 End If
@@ -356,7 +352,6 @@ Public Class SetLonLat
         SaveImg(pathSave, FileFormat, Form1.WebPic)
 
         gr.Dispose()
-        gr2.Dispose()
         Client.Dispose()
     End Sub
     Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
