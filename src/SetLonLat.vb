@@ -60,15 +60,15 @@ Public Class SetLonLat
         ' stays blank and the loop continues.
         On Error Resume Next
         Dim Client As New WebClient
-        Dim Url1 As String
+        Dim AppPath As String
         Dim Bmp As Bitmap
         Dim g As Graphics
         Dim HNum As Integer
-        Dim pColX, pRowY, pColXMin, pRowYMin As Long
+        Dim pColX, pRowY, xt, yt As Long
         Dim m As IO.MemoryStream
-        pColX = 0 : pRowY = 0 : pColXMin = 0 : pRowYMin = 0
+        pColX = 0 : pRowY = 0 : xt = 0 : yt = 0
         Pb.Image = Nothing
-        Url1 = My.Application.Info.DirectoryPath
+        AppPath = My.Application.Info.DirectoryPath
         getWindowXY(Form1.WebPic, lon, Lat, ZoomLevelInt)
         ' The grid is widened by one tile on each side, which gives the +3. For example, columns
         ' 10..12 become 9..13, so WNum = 5 and the bitmap is 1280 px wide.
@@ -82,9 +82,9 @@ Public Class SetLonLat
             End If
         End If
         Oknum = 0
-        pColXMin = 0
+        xt = 0
         For pColX = pColXminNum - 1 To pColXmaxNum + 1
-            pRowYMin = 0
+            yt = 0
             ' The loop steps upward, so it runs only while pRowYmaxNum - 1 <= pRowYminNum + 1; the
             ' "max" row is the smaller tile row number.
             For pRowY = pRowYmaxNum - 1 To pRowYminNum + 1
@@ -108,28 +108,28 @@ Public Class SetLonLat
                 If Err404Int = 0 Then
                     If ValueNum = 0 Then
                         m = New IO.MemoryStream(Client.DownloadData(RealURL))
-                        g.DrawImage(System.Drawing.Image.FromStream(m), (pColXMin - 1) * 256, (pRowYMin - 1) * 256)
+                        g.DrawImage(System.Drawing.Image.FromStream(m), (xt - 1) * 256, (yt - 1) * 256)
                         Form1.WebPic.Image = Bmp
                     ElseIf ValueNum > 0 Then
-                        g.DrawImage(System.Drawing.Image.FromFile(Url1 & "/ept.jpg"), (pColXMin - 1) * 256, (pRowYMin - 1) * 256)
+                        g.DrawImage(System.Drawing.Image.FromFile(AppPath & "/ept.jpg"), (xt - 1) * 256, (yt - 1) * 256)
                         Form1.WebPic.Image = Bmp
                     End If
                 ElseIf Err404Int > 0 Then
 
-                    g.DrawImage(System.Drawing.Image.FromFile(Url1 & "/ept.jpg"), (pColXMin - 1) * 256, (pRowYMin - 1) * 256)
+                    g.DrawImage(System.Drawing.Image.FromFile(AppPath & "/ept.jpg"), (xt - 1) * 256, (yt - 1) * 256)
 
                     Form1.WebPic.Image = Bmp
                 End If
 
                 Oknum = Oknum + 1
-                pRowYMin = pRowYMin + 1
+                yt = yt + 1
                 ' DoEvents keeps the form repainting while tiles load, but it also lets UI events
                 ' run in the middle of the loop.
                 Application.DoEvents()
                 ' For example, with a 5 x 4 grid, after 10 tiles this shows 10 / 5 / 4 = "50.00%".
                 Form1.Text = "天地图2.0-Viewer  " & Format(Oknum / WNum / HNum, "0.00%")
             Next
-            pColXMin = pColXMin + 1
+            xt = xt + 1
         Next
         g.Dispose()
         Client.Dispose()
@@ -255,7 +255,7 @@ Public Class SetLonLat
     Public Sub DownloadWebImg(ByVal Pb As PictureBox, ByVal lon As Double, ByVal Lat As Double, ByRef URL As String, ByVal LevelId As String)
         On Error Resume Next
         Dim Client As New WebClient
-        Dim Url1 As String
+        Dim AppPath As String
         Dim Bmp As Bitmap
         Dim gr As Graphics
         Dim HNum As Integer
@@ -264,7 +264,7 @@ Public Class SetLonLat
         pColX = 0 : pRowY = 0
         Form1.WebPic.Image = Nothing
         Pb.Image = Nothing
-        Url1 = My.Application.Info.DirectoryPath
+        AppPath = My.Application.Info.DirectoryPath
 
         Dim pColXminNum, pColXmaxNum, pRowYmaxNum As Long
         Dim lon1 As Double
@@ -301,12 +301,10 @@ Public Class SetLonLat
                 URL = "http://" & URL
             End If
         End If
-        Dim yt As Long = 0
+        Dim xt As Long = 0
 
-        ' Columns form the outer loop, so yt is the horizontal tile offset and xt the vertical
-        ' one.
         For pColX = pColXminNum To pColXmaxNum
-            Dim xt As Long = 0
+            Dim yt As Long = 0
             For pRowY = pRowYmaxNum To pRowYMin
                 If Not GetPixCountry Then
                     If TxtRadioSelIs Then
@@ -333,19 +331,19 @@ Public Class SetLonLat
                 If Err404Int = 0 Then
                     If ValueNum = 0 Then
                         m = New IO.MemoryStream(Client.DownloadData(RealURL))
-                        gr.DrawImage(System.Drawing.Image.FromStream(m), yt * 256, xt * 256)
+                        gr.DrawImage(System.Drawing.Image.FromStream(m), xt * 256, yt * 256)
                     ElseIf ValueNum > 0 Then
-                        gr.DrawImage(System.Drawing.Image.FromFile(Url1 & "/ept.jpg"), yt * 256, xt * 256)
+                        gr.DrawImage(System.Drawing.Image.FromFile(AppPath & "/ept.jpg"), xt * 256, yt * 256)
                     End If
                 ElseIf Err404Int > 0 Then
-                    gr.DrawImage(System.Drawing.Image.FromFile(Url1 & "/ept.jpg"), yt * 256, xt * 256)
+                    gr.DrawImage(System.Drawing.Image.FromFile(AppPath & "/ept.jpg"), xt * 256, yt * 256)
                 End If
                 Oknum = Oknum + 1
-                xt = xt + 1
+                yt = yt + 1
                 Application.DoEvents()
                 Form1.Text = "天地图2.0-Viewer  " & Format(Oknum / WNum / HNum, "0.00%")
             Next
-            yt = yt + 1
+            xt = xt + 1
         Next
 
         Form1.WebPic.Image = Bmp
