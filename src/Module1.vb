@@ -27,7 +27,7 @@ Module Module1
     Public NumLat As Double '应有图片的个数－lat值
     Public Err404Int As Integer = 0 '获取服务器返回代码
 
-    Public strURL As String   '无用的代码
+    Public strURL As String   '地图服务地址
     Public StringURLLine() As String    '无用的代码
     Public UpX As Integer     '点击后判断鼠标在图片中的位置，为了保存坐标文件计算用
     Public UpY As Integer
@@ -39,8 +39,8 @@ Module Module1
     Public Xmax As Double '点击MaxXY的经度
     Public Ymax As Double '点击MaxXY的纬度
     ''' <summary>
-    ''' These counts are set by the last GetColRowNum or getDownXY call and reused by every col,row
-    ''' to degree conversion. A level change must recompute them first.
+    ''' These counts are set by the last GetColRowNumMin, GetColRowNumMax or getDownXY call and
+    ''' reused by every col,row to degree conversion. A level change must recompute them first.
     ''' </summary>
     Public LonNumAll As Long '总的列数
     Public LatNumAll As Long '总的行数
