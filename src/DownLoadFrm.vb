@@ -1,5 +1,3 @@
-Imports System
-
 Public Class DownLoadFrm
 
     Private Sub DownLoadFrm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load

@@ -1,6 +1,3 @@
-Imports System.Drawing.Drawing2D
-Imports System.Drawing.Imaging
-
 Public Class Form1
     Private iwheel As Integer = 0
     '移动

@@ -1,9 +1,6 @@
-Imports System.Data.OleDb
 Imports System.IO
 Imports System.Net
-Imports System.IO.File
 Imports System.Text
-Imports System.Threading.Thread
 Module Module1
     Public pColXminNum As Long
     Public pRowYminNum As Long

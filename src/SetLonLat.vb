@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Net
-Imports System.Drawing.Imaging
 
 Public Class SetLonLat
     Dim Oknum As Integer = 0
