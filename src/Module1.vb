@@ -20,8 +20,8 @@ Module Module1
     Public ChooseLevel As String '获取选择的层级
 
     Public ZoomLevelInt As Integer '层级
-    Public NumLon As Double '应有图片的个数－lon值
-    Public NumLat As Double '应有图片的个数－lat值
+    Public NumLon As Double '输入的中心点经度
+    Public NumLat As Double '输入的中心点纬度
     Public Err404Int As Integer = 0 '获取服务器返回代码
 
     Public strURL As String   '地图服务地址
