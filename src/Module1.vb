@@ -490,12 +490,13 @@ Module Module1
         ' The extension after the last dot is compared in lower case. Only jpg, jpeg, tif and tiff
         ' get a world file name. For any other name WorldFileName stays Nothing and the StreamWriter
         ' below throws.
-        Dim FileExt As String = LCase(Mid(FilePath, InStrRev(FilePath, ".") + 1)) 'path的扩展名
+        Dim FileExt As String 'path的扩展名
         Dim ie As Long '文件名中的点开始计数
         Dim WorldFileName As String = Nothing
         Dim ZuoShangX As Double  '左上角经纬度坐标
         Dim ZuoShangY As Double
         ie = InStrRev(FilePath, ".")  '文件中最后一个点
+        FileExt = LCase(Mid(FilePath, ie + 1))
         Select Case FileExt '判断文件格式
             Case "jpg", "jpeg" '与图像同名，格式为jgw
                 ' Left keeps the dot, so "map.jpg" becomes "map.jgw".
