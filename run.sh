@@ -28,7 +28,11 @@ if [ "${1:-}" = test ]; then
   # The runner sits beside the tests, so the program's folder (the entry assembly's) holds info.txt and ept.jpg.
   out=tests/ColRowNum.Tests/bin/Debug/net48
   cp "$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')"/xunit.runner.console/2.9.3/tools/net48/{xunit.console.exe*,xunit.runner.*} $out/
-  xvfb-run -a mono $out/xunit.console.exe $out/ColRowNum.Tests.dll -parallel none -appdomains denied "${@:2}"
+  rm -f $out/results.xml
+  # Now and then Mono's timer thread throws while the runtime exits, after every result is written,
+  # and the exit code turns 1; the results file, written only at the end of a run, decides then.
+  xvfb-run -a mono $out/xunit.console.exe $out/ColRowNum.Tests.dll -parallel none -appdomains denied \
+    -xml $out/results.xml "${@:2}" || grep -q '<assembly .* failed="0" .* errors="0"' $out/results.xml
 else
   mono src/bin/Debug/net48/ColRowNum.exe
 fi
